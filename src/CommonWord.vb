@@ -140,7 +140,7 @@ Imports System.Runtime.InteropServices
         End Get
     End Property
 
-    Default Public Overrides Property SrcPaperSize(Optional ByVal _orientation As ORIENTATION = ORIENTATION.PORTRAIT) As System.Drawing.Size
+    Public Overrides Property SrcPaperSize(Optional ByVal _orientation As ORIENTATION = ORIENTATION.PORTRAIT) As System.Drawing.Size
         Get
             ' Result is in tenths of a millimetre, read from the first section when one
             ' exists. For example, a 595.3 pt wide page gives 210 mm, which becomes 2100. The

@@ -1,0 +1,6 @@
+''' <summary>
+''' イメージサイズ変更率のトラックバー
+''' </summary>
+Friend Class RevTrackBar
+    Inherits TrackBar
+End Class
