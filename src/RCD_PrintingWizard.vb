@@ -1,13 +1,11 @@
 Imports LPSDKControllerLib
 
-''' <summary>
-''' 印刷ウィザード: プリンタ、設定ページ、印刷範囲、出力用紙のプレビュー
-''' </summary>
+''' <summary>印刷ウィザード: プリンタ、設定ページ、印刷範囲、出力用紙のプレビュー</summary>
 Partial Friend Class RCD_PrintingWizard
 
     Private m_comObj As CommonBase
     Private m_page As UC_LayoutSettings
-    ''' <summary>True while a new page loads: in recover mode the handed-in rate is kept.</summary>
+    ''' <summary>ページのLoad中 (復元モードでは引き継いだ変更率を残す)</summary>
     Private m_bPageLoading As Boolean
 
     ''' <param name="recoverSetting">前回の状態 (Nothing: 新規)</param>
@@ -49,7 +47,6 @@ Partial Friend Class RCD_PrintingWizard
             Me.RCCB_Preview.Checked = m_comObj.SDKSetting.PS_Preview
             Me.RCBTN_BINDING.Checked = m_comObj.UISettings.IsBinding
 
-            '最初はイメージサイズ、復元時は前回のページ
             Me.ShowPage(If(Me.IsRecoverMode, Me.PrtWizSetting.State, PW_STATE.PW_STATE_IMAGESIZE))
         Catch ex As ExceptionBase
             ex.ShowErrMsgBox()
@@ -61,9 +58,7 @@ Partial Friend Class RCD_PrintingWizard
         End Try
     End Sub
 
-    ''' <summary>
-    ''' 新しい設定ページを表示 (前のページは破棄)
-    ''' </summary>
+    ''' <summary>新しい設定ページを表示 (前のページは破棄)</summary>
     Private Sub ShowPage(ByVal state As PW_STATE)
         Dim oldPage As UC_LayoutSettings = m_page
 
@@ -74,7 +69,6 @@ Partial Friend Class RCD_PrintingWizard
 
         m_bPageLoading = True
         m_page = New UC_LayoutSettings(Me, m_comObj, state)
-        ' Runs after the page's own Load handler.
         AddHandler m_page.Load, Sub() m_bPageLoading = False
         m_page.Dock = DockStyle.Fill
         Me.RCP_Page.Controls.Clear()
@@ -82,9 +76,7 @@ Partial Friend Class RCD_PrintingWizard
         Me.RCP_Page.Controls.Add(m_page)
     End Sub
 
-    ''' <summary>
-    ''' ページ切り替え (フチなしは NoMarginInfo の確認後)
-    ''' </summary>
+    ''' <summary>ページ切り替え (フチなしは NoMarginInfo の確認後)</summary>
     Private Sub RCBTN_State_Click(ByVal sender As Object, ByVal e As EventArgs) Handles RCBTN_IMAGESIZE.Click, RCBTN_LAYOUT.Click, RCBTN_FULLBLEED.Click
         Try
             Dim state As PW_STATE = PW_STATE.PW_STATE_IMAGESIZE
@@ -147,9 +139,7 @@ Partial Friend Class RCD_PrintingWizard
         Me.RCUD_To.Enabled = Me.RCRB_FromTo.Checked
     End Sub
 
-    ''' <summary>
-    ''' 印刷 (DialogResult.OK): 範囲とプレビュー指定を渡す
-    ''' </summary>
+    ''' <summary>印刷 (DialogResult.OK): 範囲とプレビュー指定を渡す</summary>
     Private Sub RCBTN_PRINT_Click(ByVal sender As Object, ByVal e As EventArgs) Handles RCBTN_PRINT.Click
         Try
             m_comObj.PrintOutRange = If(Me.RCRB_FromTo.Checked, RANGE.FROMTO, If(Me.RCRB_Current.Checked, RANGE.CURRENT, RANGE.ALL))
@@ -172,9 +162,7 @@ Partial Friend Class RCD_PrintingWizard
         Return If(ix < 0, New Size(1, 1), New Size({2, 2, 3, 4, 3, 4}(ix), {1, 2, 2, 2, 3, 4}(ix)))
     End Function
 
-    ''' <summary>
-    ''' 出力用紙とN-upをドライバ設定に入れ、変更率を記録してプレビューを更新
-    ''' </summary>
+    ''' <summary>出力用紙とN-upをドライバ設定に入れ、変更率を記録してプレビューを更新</summary>
     Public Sub ChangePreviewImage(ByVal rate As Integer)
         Dim sdk As SDKSetting = m_comObj.SDKSetting
         Dim margin As Size = sdk.DrvMarginSize
@@ -203,9 +191,7 @@ Partial Friend Class RCD_PrintingWizard
         Me.ChangePreviewImageBinding()
     End Sub
 
-    ''' <summary>
-    ''' 中綴じをボタンとドライバ設定に合わせ、用紙を描き直す (折り線は中綴じ時)
-    ''' </summary>
+    ''' <summary>中綴じをボタンとドライバ設定に合わせ、用紙を描き直す (折り線は中綴じ時)</summary>
     Public Sub ChangePreviewImageBinding()
         Dim sdk As SDKSetting = m_comObj.SDKSetting
         Dim pw As Integer = sdk.PS_OutPaperWidth

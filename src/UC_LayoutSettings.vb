@@ -302,15 +302,18 @@ Partial Friend Class UC_LayoutSettings
         Dim rcItem As Rectangle = e.Bounds
 
         ' The background depends on whether the item is selected and whether the list has focus;
-        ' unselected items get a third colour.
+        ' unselected items get a third colour. It is set only when it changes, since setting it
+        ' repaints the list, which would paint it again without end.
+        Dim backColor As Color = ColorTranslator.FromWin32(16777215)
         If e.Item.Selected Then
             If RCLV_Layout.Focused Then
-                e.Item.BackColor = ColorTranslator.FromWin32(8438015)
+                backColor = ColorTranslator.FromWin32(8438015)
             Else
-                e.Item.BackColor = ColorTranslator.FromWin32(12640511)
+                backColor = ColorTranslator.FromWin32(12640511)
             End If
-        Else
-            e.Item.BackColor = ColorTranslator.FromWin32(16777215)
+        End If
+        If e.Item.BackColor <> backColor Then
+            e.Item.BackColor = backColor
         End If
         e.DrawBackground()
 
