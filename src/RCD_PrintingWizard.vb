@@ -144,7 +144,7 @@ Partial Friend Class RCD_PrintingWizard
         Try
             m_comObj.PrintOutRange = If(Me.RCRB_FromTo.Checked, RANGE.FROMTO, If(Me.RCRB_Current.Checked, RANGE.CURRENT, RANGE.ALL))
             m_comObj.FromPage = CInt(Me.RCUD_From.Value)
-            m_comObj.ToPage = CInt(Math.Max(Me.RCUD_From.Value, Me.RCUD_To.Value))
+            m_comObj.ToPage = CInt(Me.RCUD_To.Value)
             m_comObj.SDKSetting.PS_Preview = Me.RCCB_Preview.Checked
         Catch ex As ExceptionBase
             ex.ShowErrMsgBox()
