@@ -5,8 +5,6 @@ Partial Friend Class RCD_PrintingWizard
 
     Private m_comObj As CommonBase
     Private m_page As UC_LayoutSettings
-    ''' <summary>ページのLoad中 (復元モードでは引き継いだ変更率を残す)</summary>
-    Private m_bPageLoading As Boolean
 
     ''' <param name="recoverSetting">前回の状態 (Nothing: 新規)</param>
     Public Sub New(ByVal comObj As CommonBase, ByVal recoverSetting As PrtWizSetting)
@@ -16,8 +14,8 @@ Partial Friend Class RCD_PrintingWizard
         Me.PrtWizSetting = If(recoverSetting, New PrtWizSetting())
     End Sub
 
-    ''' <summary>前回の状態を引き継いで開いたか</summary>
-    Public ReadOnly Property IsRecoverMode As Boolean
+    ''' <summary>前回の状態を引き継ぐか (開いて最初のページのLoadまで。以後のページは新規と同じ)</summary>
+    Public Property IsRecoverMode As Boolean
     ''' <summary>表示中のページと変更率</summary>
     Public ReadOnly Property PrtWizSetting As PrtWizSetting
 
@@ -67,9 +65,8 @@ Partial Friend Class RCD_PrintingWizard
         Me.RCBTN_LAYOUT.Checked = (state = PW_STATE.PW_STATE_LAYOUT)
         Me.RCBTN_FULLBLEED.Checked = (state = PW_STATE.PW_STATE_FULLBLEED)
 
-        m_bPageLoading = True
         m_page = New UC_LayoutSettings(Me, m_comObj, state)
-        AddHandler m_page.Load, Sub() m_bPageLoading = False
+        AddHandler m_page.Load, Sub() Me.IsRecoverMode = False
         m_page.Dock = DockStyle.Fill
         Me.RCP_Page.Controls.Clear()
         If oldPage IsNot Nothing Then oldPage.Dispose()
@@ -187,7 +184,7 @@ Partial Friend Class RCD_PrintingWizard
         sdk.PS_OutPaperHeight = paper.Height
         sdk.PS_Nup = nup
         sdk.PS_NupOrder = m_comObj.UISettings.NupOrder
-        If Not (Me.IsRecoverMode AndAlso m_bPageLoading) Then Me.PrtWizSetting.ImageSizeRate = rate
+        If Not Me.IsRecoverMode Then Me.PrtWizSetting.ImageSizeRate = rate
         Me.ChangePreviewImageBinding()
     End Sub
 

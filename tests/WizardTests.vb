@@ -90,7 +90,8 @@ Public Class WizardTests
     Public Sub BackToTheApplicationReopensTheWizardInRecoverMode()
         OnNextDialog(Sub(f)
                          Dim wiz As RCD_PrintingWizard = DirectCast(f, RCD_PrintingWizard)
-                         CurrentPage(wiz).RCUD_ImageSize.Value = 90
+                         CurrentPage(wiz).RCCMB_RollWidth.SelectedItem = "431.8 mm"
+                         CurrentPage(wiz).RCUD_ImageSize.Value = 70
                          OnNextDialog(Sub(g)
                                           DirectCast(g, NoMarginInfo).RB_BackToApp.Checked = True
                                           DirectCast(g, NoMarginInfo).Btn_OK.PerformClick()
@@ -99,17 +100,33 @@ Public Class WizardTests
                      End Sub)
         Me.Common.ShowPrintWizard()
 
+        ' The reopened wizard restores only its first page: the borderless page then starts afresh,
+        ' on a roll whose smallest scale is above 70 %.
         Dim recovered As RCD_PrintingWizard = Nothing
         Dim rate As Decimal
+        Dim errorShown As Boolean = False
+        Dim errorCloser As Timer = Nothing
+        Dim resultAfterFullBleed As DialogResult
         OnNextDialog(Sub(f)
                          recovered = DirectCast(f, RCD_PrintingWizard)
                          rate = CurrentPage(recovered).RCUD_ImageSize.Value
+                         OnNextDialog(Sub(g)
+                                          errorCloser = OnNextDialog(Sub(h)
+                                                                         errorShown = True
+                                                                         h.Close()
+                                                                     End Sub)
+                                          DirectCast(g, NoMarginInfo).Btn_OK.PerformClick()
+                                      End Sub)
+                         recovered.RCBTN_FULLBLEED.PerformClick()
+                         errorCloser.Dispose()
+                         resultAfterFullBleed = recovered.DialogResult
                          recovered.RCBTN_CANCEL.PerformClick()
                      End Sub)
         Me.Common.ShowPrintWizard()
 
-        Assert.True(recovered.IsRecoverMode)
-        Assert.Equal(PW_STATE.PW_STATE_IMAGESIZE, recovered.PrtWizSetting.State)
-        Assert.Equal(90D, rate)
+        Assert.Equal(70D, rate)
+        Assert.Equal(PW_STATE.PW_STATE_FULLBLEED, recovered.PrtWizSetting.State)
+        Assert.False(errorShown)
+        Assert.Equal(DialogResult.None, resultAfterFullBleed)
     End Sub
 End Class
