@@ -124,5 +124,6 @@ Friend Class BannerCreationInfo
             area.Inflate(-(borderThickness / 2), -(borderThickness / 2))
             e.Graphics.DrawRectangle(pen, area)
         End If
+        pen.Dispose()
     End Sub
 End Class

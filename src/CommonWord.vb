@@ -62,13 +62,15 @@ Imports System.Runtime.InteropServices
     Private Sub WdEvt_DocumentChange() Handles m_appliObj.DocumentChange
         ' The active document is fetched only to be released. Both exit paths call
         ' ReleaseComObject so the runtime callable wrapper is not left holding a reference.
-        Dim doc As Word.Document = Me.m_appliObj.ActiveDocument
+        ' Once the last document is closed Word has none, and there is nothing to fetch.
+        Dim doc As Word.Document = Nothing
+        If (0 < Me.m_appliObj.Documents.Count) Then doc = Me.m_appliObj.ActiveDocument
         If Me.ToolBarController Is Nothing Then
-            Marshal.ReleaseComObject(doc)
+            If doc IsNot Nothing Then Marshal.ReleaseComObject(doc)
             Return
         End If
         Me.ToolBarController.UpdateInstance()
-        Marshal.ReleaseComObject(doc)
+        If doc IsNot Nothing Then Marshal.ReleaseComObject(doc)
     End Sub
     Public Overrides ReadOnly Property AppVersion() As Decimal
         Get

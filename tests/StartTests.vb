@@ -1,5 +1,6 @@
 Imports Word = Microsoft.Office.Interop.Word
 Imports Office = Microsoft.Office.Core
+Imports System.Reflection
 
 Public Class StartTests
     Inherits AddInTest
@@ -17,6 +18,14 @@ Public Class StartTests
         Options.ShowBannerInfo = False
         DirectCast(controls(1), Office.CommandBarButton).Execute()
         Assert.Equal(Word.WdOrientation.wdOrientLandscape, app.ActiveDocument.PageSetup.Orientation)
+
+        ' Closing the last document leaves Word with no active document; Word's change event then
+        ' reaches the add-in's handler, which must not throw (Word would drop the toolbar update).
+        app.ActiveDocument.Close()
+        app.ActiveDocument.Close()
+        Dim documentChange As Word.Application.DocumentChangeEventHandler =
+            GetType(Word.Application).GetField("DocumentChangeEvent", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(app)
+        documentChange.Invoke()
     End Sub
 
     <Fact>

@@ -175,6 +175,13 @@ Namespace Microsoft.Office.Interop.Word
             Me.m_app.OnDocumentChange()
             Return doc
         End Function
+
+        ' The document opened last before it becomes the active one, or none when it was the last.
+        Friend Sub Remove(doc As Document)
+            Me.m_list.Remove(doc)
+            Me.m_app.m_activeDoc = If(Me.m_list.Count = 0, Nothing, Me.m_list(Me.m_list.Count - 1))
+            Me.m_app.OnDocumentChange()
+        End Sub
     End Class
 
     Public Class Document
@@ -203,6 +210,10 @@ Namespace Microsoft.Office.Interop.Word
 
         Public Sub Protect(Type As WdProtectionType)
             Me.m_protection = Type
+        End Sub
+
+        Public Sub Close()
+            Me.m_app.Documents.Remove(Me)
         End Sub
 
         Public Sub PrintOut(Optional Background As Object = Nothing, Optional Append As Object = Nothing,
