@@ -100,7 +100,7 @@ Imports System.Runtime.InteropServices
             If (Me.m_appliObj.Documents.Count = 0) Then
                 Return Me.m_appliObj.CommandBars
             End If
-            Return DirectCast(Me.m_appliObj.ActiveDocument, Word.Document).CommandBars
+            Return Me.m_appliObj.ActiveDocument.CommandBars
         End Get
     End Property
     Public Overrides ReadOnly Property MenuBarName() As String
@@ -124,21 +124,19 @@ Imports System.Runtime.InteropServices
 
     Public Overrides ReadOnly Property AppPaperMinSize() As System.Drawing.Size
         Get
-            Dim minSize As New System.Drawing.Size(26, 26)
-            Return minSize
+            Return New System.Drawing.Size(26, 26)
         End Get
     End Property
 
     Public Overrides ReadOnly Property AppPaperMaxSize() As System.Drawing.Size
         Get
-            Dim maxSize As New System.Drawing.Size(5587, 5587)
-            Return maxSize
+            Return New System.Drawing.Size(5587, 5587)
         End Get
     End Property
 
     Public Overrides ReadOnly Property AppActiveFileName() As String
         Get
-            Return DirectCast(Me.m_appliObj.ActiveDocument, Word.Document).Name
+            Return Me.m_appliObj.ActiveDocument.Name
         End Get
     End Property
 
@@ -153,15 +151,14 @@ Imports System.Runtime.InteropServices
             Dim dWidth As Single
             ' A document with no sections falls back to the document-level PageSetup.
             If doc.Sections.Count = 0 Then
-                dWidth = Me.m_appliObj.PointsToMillimeters(DirectCast(doc, Word.Document).PageSetup.PageWidth)
-                dHeight = Me.m_appliObj.PointsToMillimeters(DirectCast(doc, Word.Document).PageSetup.PageHeight)
+                dWidth = Me.m_appliObj.PointsToMillimeters(doc.PageSetup.PageWidth)
+                dHeight = Me.m_appliObj.PointsToMillimeters(doc.PageSetup.PageHeight)
             Else
                 dWidth = Me.m_appliObj.PointsToMillimeters(doc.Sections.First.PageSetup.PageWidth)
 
                 dHeight = Me.m_appliObj.PointsToMillimeters(doc.Sections.First.PageSetup.PageHeight)
             End If
-            Dim tSrcPaperSize As Size = New Size(Convert.ToInt32(dWidth * 10), Convert.ToInt32(dHeight * 10))
-            Return tSrcPaperSize
+            Return New Size(Convert.ToInt32(dWidth * 10), Convert.ToInt32(dHeight * 10))
         End Get
         Set(ByVal value As System.Drawing.Size)
             ' Word's printer is switched to the target printer before the page is shaped, so
@@ -181,7 +178,7 @@ Imports System.Runtime.InteropServices
                 doc.PageSetup.RightMargin = Me.m_appliObj.MillimetersToPoints(Convert.ToSingle((Me.SDKSetting.DrvMarginSize.Width / 20.0) + 0.2))
                 doc.PageSetup.TopMargin = Me.m_appliObj.MillimetersToPoints(Convert.ToSingle(Me.SDKSetting.DrvMarginSize.Height / 20.0))
                 doc.PageSetup.BottomMargin = Me.m_appliObj.MillimetersToPoints(Convert.ToSingle((Me.SDKSetting.DrvMarginSize.Height / 20.0) + 0.2))
-            ElseIf (Convert.ToDouble(AppVersion) < 12.0#) Then
+            ElseIf (AppVersion < 12D) Then
                 doc.PageSetup.LeftMargin = Me.m_appliObj.MillimetersToPoints(Convert.ToSingle(Me.SDKSetting.DrvMarginSize.Width / 20.0))
                 doc.PageSetup.RightMargin = Me.m_appliObj.MillimetersToPoints(Convert.ToSingle((Me.SDKSetting.DrvMarginSize.Width / 20.0) + 0.2))
                 doc.PageSetup.TopMargin = Me.m_appliObj.MillimetersToPoints(Convert.ToSingle((Me.SDKSetting.DrvMarginSize.Height / 20.0) + 0.2))
@@ -447,18 +444,18 @@ Imports System.Runtime.InteropServices
                     ' A first argument of False makes PrintOut run in the foreground, so it
                     ' returns after the job is handed off and before the preview or restore
                     ' steps. Only the current page is printed.
-                    DirectCast(ActiveDocument, Word.Document).PrintOut(False, Type.Missing, Word.WdPrintOutRange.wdPrintCurrentPage, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing,
+                    ActiveDocument.PrintOut(False, Type.Missing, Word.WdPrintOutRange.wdPrintCurrentPage, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing,
                                                                        Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing)
                 Case RANGE.FROMTO
 
                     ' From and To pages are passed as strings in the fifth and sixth
                     ' positions, with the range set to wdPrintFromTo.
-                    DirectCast(ActiveDocument, Word.Document).PrintOut(False, Type.Missing, Word.WdPrintOutRange.wdPrintFromTo, Type.Missing, Me.FromPage.ToString(), Me.ToPage.ToString(),
+                    ActiveDocument.PrintOut(False, Type.Missing, Word.WdPrintOutRange.wdPrintFromTo, Type.Missing, Me.FromPage.ToString(), Me.ToPage.ToString(),
                                                                        Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing)
 
                 Case Else
                     ' Other ranges print the whole document with Word's defaults.
-                    DirectCast(ActiveDocument, Word.Document).PrintOut(False, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing,
+                    ActiveDocument.PrintOut(False, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing,
                                                                        Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing)
             End Select
 

@@ -223,8 +223,8 @@ Partial Friend Class UC_LayoutSettings
             headAreaX = m_comObj.SDKSetting.DrvMarginSize.Width
 
             'ロール幅が0pxの時でも印刷出来るようにする。
-            RCUD_ImageSize.Minimum = CDec(Math.Min(CInt(Math.Max((yMin - headAreaX) * 100 / (sizeBase.Width - headAreaX) + 0.5,
-                                (yMin - headAreaY) * 100 / (sizeBase.Height - headAreaY) + 0.5)), 100))
+            RCUD_ImageSize.Minimum = Math.Min(CInt(Math.Max((yMin - headAreaX) * 100 / (sizeBase.Width - headAreaX) + 0.5,
+                                (yMin - headAreaY) * 100 / (sizeBase.Height - headAreaY) + 0.5)), 100)
 
             'スライドバーの拡大率も最小拡大率まで縮小する
             RCTB_ImageSize.Minimum = CInt(RCUD_ImageSize.Minimum)
